@@ -118,13 +118,15 @@ Public Class filework
 
     Sub fweb(ByVal sturl As String)
         Dim f3 As New Form3
+        f3.WebBrowser1.Navigate(sturl)
+        f3.Show()
     End Sub
 
     Sub overwrite(ByVal st As String)
         arst.Add(st)
         Dim fi As System.IO.FileInfo
         Dim di As New System.IO.DirectoryInfo(Application.StartupPath & "\" & VB_FDR)
-        For Each fi In di.GetFiles("*.txt", System.IO.SearchOption.AllDirectories)
+        For Each fi In di.GetFiles("*.csv", System.IO.SearchOption.AllDirectories)
             stread(fi.FullName)
         Next
     End Sub
@@ -262,6 +264,7 @@ Public Class filework
             name = System.IO.Path.GetFileNameWithoutExtension(fi.FullName) '名前　
             form.favpas(pas, name)
         Next fi
+        form.Show()
     End Sub
 
     Sub doproc(ByVal pas As String)
