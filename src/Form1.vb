@@ -29,13 +29,16 @@ Public Class Form1
         fw.ccb2(TextBox5.Text)
     End Sub
 
-    ' A listed line is "name","title","comment","URL": split on quotes, 5 is the comment, 7 the URL.
+    ' A listed line is "name","title","comment","URL": split on quotes, 5 is the comment, 7 the URL;
+    ' a shorter line (such as the rest of a comment that holds a line break) does nothing.
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
-        fw.fshow(ListBox1.Text.Split(""""c)(5))
+        Dim fields() As String = ListBox1.Text.Split(""""c)
+        If fields.Length > 5 Then fw.fshow(fields(5))
     End Sub
 
     Private Sub Button5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button5.Click
-        fw.fweb(ListBox1.Text.Split(""""c)(7))
+        Dim fields() As String = ListBox1.Text.Split(""""c)
+        If fields.Length > 7 Then fw.fweb(fields(7))
     End Sub
 
     Private Sub Button6_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button6.Click

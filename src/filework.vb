@@ -91,17 +91,19 @@ Public Class filework
         str = sr.ReadLine
         While Not IsNothing(str)
             ' Indexes 1 and 5 are the first and third quoted fields; a line with fewer than three
-            ' fields throws.
+            ' fields (such as the rest of a comment that holds a line break) is skipped.
             Dim strArray() As String = str.Split(New [Char]() {""""c})
-            Dim chan As String = strArray(1)
-            Dim chan2 As String = strArray(5)
-            chan = chan.Replace("""", "")
-            chan2 = chan2.Replace("""", "")
-            Dim act As String = UCase(st)
-            Dim act2 As String = UCase(chan)
-            Dim act3 As String = UCase(chan2)
-            If act2.IndexOf(act) >= 0 OrElse act3.IndexOf(act) >= 0 Then
-                r.readchan(str)
+            If strArray.Length > 5 Then
+                Dim chan As String = strArray(1)
+                Dim chan2 As String = strArray(5)
+                chan = chan.Replace("""", "")
+                chan2 = chan2.Replace("""", "")
+                Dim act As String = UCase(st)
+                Dim act2 As String = UCase(chan)
+                Dim act3 As String = UCase(chan2)
+                If act2.IndexOf(act) >= 0 OrElse act3.IndexOf(act) >= 0 Then
+                    r.readchan(str)
+                End If
             End If
             str = sr.ReadLine
         End While
@@ -129,6 +131,8 @@ Public Class filework
         For Each fi In di.GetFiles("*.csv", System.IO.SearchOption.AllDirectories)
             stread(fi.FullName)
         Next
+        artxt.Clear()
+        arst.Clear()
     End Sub
 
     Private Sub stread(ByVal fulpas As String)
@@ -144,37 +148,43 @@ Public Class filework
                 foilname = str
                 starray = foilname.Split(New [Char]() {""""c})
                 ' Splitting "a","b","c","d" on quotes gives "", a, ",", b, ",", c, ",", d, "", so
-                ' indexes 1, 3, 5 and 7 are the four fields; a shorter line throws.
-                foita = starray(1)
-                chan = starray(3)
-                ogawa = starray(5)
-                niigawa = starray(7)
-                foita = foita.Replace("""", "")
-                chan = chan.Replace("""", "")
-                ogawa = ogawa.Replace("""", "")
-                niigawa = niigawa.Replace("""", "")
-                ' Compares the third field with the first text given to fshow; if fshow was never
-                ' called, artxt(0) throws and the Catch silently ends this file.
-                If ogawa = artxt(0) Then
-                    ' The reader is closed first because the writer below opens the same file for
-                    ' overwrite.
-                    sr.Close()
-                    sw = New System.IO.StreamWriter(fulpas, False, System.Text.Encoding.GetEncoding("shift-jis"))
-                    ' The written line keeps fields one, two and four and puts arst(0) in place of
-                    ' the third.
-                    sw.WriteLine("""" & foita & """,""" & chan & """," & """" & arst(0) & """,""" & niigawa & """")
-                    sw.Close()
-                    ' Both lists are cleared only on a match, so without one the earliest entries
-                    ' stay at index 0 for the next call.
-                    artxt.Clear()
-                    arst.Clear()
-                    Exit While
+                ' indexes 1, 3, 5 and 7 are the four fields; a shorter line is skipped.
+                If starray.Length > 7 Then
+                    foita = starray(1)
+                    chan = starray(3)
+                    ogawa = starray(5)
+                    niigawa = starray(7)
+                    foita = foita.Replace("""", "")
+                    chan = chan.Replace("""", "")
+                    ogawa = ogawa.Replace("""", "")
+                    niigawa = niigawa.Replace("""", "")
+                    ' Compares the third field with the text given to fshow; if the list is empty
+                    ' (fshow never called, or a match in an earlier file cleared it), artxt(0) throws
+                    ' and the Catch ends this file.
+                    If ogawa = artxt(0) Then
+                        ' The reader is closed first because the writer below opens the same file for
+                        ' overwrite.
+                        sr.Close()
+                        Dim lines() As String = System.IO.File.ReadAllLines(fulpas, System.Text.Encoding.GetEncoding("shift-jis"))
+                        sw = New System.IO.StreamWriter(fulpas, False, System.Text.Encoding.GetEncoding("shift-jis"))
+                        ' The matched line keeps fields one, two and four and puts arst(0) in place of
+                        ' the third; the other lines are written back as they were.
+                        lines(Array.IndexOf(lines, str)) = """" & foita & """,""" & chan & """," & """" & arst(0) & """,""" & niigawa & """"
+                        For Each line As String In lines
+                            sw.WriteLine(line)
+                        Next
+                        sw.Close()
+                        ' Cleared here too, so that no later file matches the same text.
+                        artxt.Clear()
+                        arst.Clear()
+                        Exit While
+                    End If
                 End If
                 str = sr.ReadLine
             End While
             sr.Close()
         Catch ex As Exception
-
+            sr.Close()
         End Try
     End Sub
 
@@ -248,6 +258,7 @@ Public Class filework
         Dim sr As New System.IO.StreamReader(Application.StartupPath & "\" & READ_M, System.Text.Encoding.GetEncoding("shift-jis"))
         Dim str As String
         str = sr.ReadToEnd
+        sr.Close()
         form.TextBox1.Text = str
         form.Show()
         form.TextBox1.DeselectAll()

@@ -82,6 +82,7 @@ Public Class Tests
         fw.filesav("aKe", "t", "c", "u")
         fw.filesav("b", "t", "the ke", "u")
         fw.filesav("b", "t", "Ke", "u")
+        fw.filesav("b", "Ke")
         fw.filesav("c", "Ke", "c", "u")
         fw.filesav("d", "t", "KE", "u")
         main.TextBox5.Text = "Ke"
@@ -89,28 +90,31 @@ Public Class Tests
         Assert.Equal({"""aKe"",""t"",""c"",""u""", """b"",""t"",""Ke"",""u""", """b"",""t"",""the ke"",""u"""}, listed())
     End Sub
 
-    <Fact> Sub Comment_ShowsTheThirdField_AndSaveOverwritesIt()
+    <Fact> Sub Comment_ShowsTheThirdField_AndSaveOverwritesItKeepingTheOtherLines()
+        fw.filesav("n", "t")
         fw.filesav("n", "t", "old", "u")
         main.TextBox5.Text = "n"
         main.ListBox1.SelectedIndex = 0
+        main.Button4.PerformClick()
+        main.ListBox1.SelectedIndex = 1
         main.Button4.PerformClick()
         Dim f2 As Form2 = opened(Of Form2)()
         Assert.Equal("old", f2.TextBox1.Text)
         f2.TextBox1.Text = "new"
         f2.Button1.PerformClick()
-        Assert.Equal({"""n"",""t"",""new"",""u"""}, csv("n"))
+        Assert.Equal({"""n"",""t""", """n"",""t"",""new"",""u"""}, csv("n"))
     End Sub
 
-    <Fact> Sub Overwrite_ChangesNoFileWithoutAMatch_AndKeepsTheFirstTextsForTheNextCall()
+    <Fact> Sub Overwrite_ChangesNoFileWithoutAMatch_AndTheNextCallUsesItsOwnTexts()
         fw.filesav("short", "s")
         fw.filesav("other", "a", "zzz", "d")
         fw.fshow("c")
         fw.overwrite("n")
         Assert.Equal({"""short"",""s"""}, csv("short"))
         Assert.Equal({"""other"",""a"",""zzz"",""d"""}, csv("other"))
-        fw.filesav("match", "a", "c", "d")
+        fw.fshow("zzz")
         fw.overwrite("m")
-        Assert.Equal({"""match"",""a"",""n"",""d"""}, csv("match"))
+        Assert.Equal({"""other"",""a"",""m"",""d"""}, csv("other"))
     End Sub
 
     <Fact> Sub Web_OpensForm3()
