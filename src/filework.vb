@@ -94,13 +94,13 @@ Public Class filework
             ' fields (such as the rest of a comment that holds a line break) is skipped.
             Dim strArray() As String = str.Split(New [Char]() {""""c})
             If strArray.Length > 5 Then
-                Dim chan As String = strArray(1)
-                Dim chan2 As String = strArray(5)
-                chan = chan.Replace("""", "")
-                chan2 = chan2.Replace("""", "")
+                Dim name As String = strArray(1)
+                Dim comment As String = strArray(5)
+                name = name.Replace("""", "")
+                comment = comment.Replace("""", "")
                 Dim act As String = UCase(st)
-                Dim act2 As String = UCase(chan)
-                Dim act3 As String = UCase(chan2)
+                Dim act2 As String = UCase(name)
+                Dim act3 As String = UCase(comment)
                 If act2.IndexOf(act) >= 0 OrElse act3.IndexOf(act) >= 0 Then
                     r.readchan(str)
                 End If
@@ -136,7 +136,7 @@ Public Class filework
     End Sub
 
     Private Sub stread(ByVal fulpas As String)
-        Dim foita, chan, ogawa, niigawa As String
+        Dim name, title, comment, url As String
         Dim str As String
         Dim sr As New System.IO.StreamReader(fulpas, System.Text.Encoding.GetEncoding("shift-jis"))
         Dim sw As System.IO.StreamWriter
@@ -150,18 +150,18 @@ Public Class filework
                 ' Splitting "a","b","c","d" on quotes gives "", a, ",", b, ",", c, ",", d, "", so
                 ' indexes 1, 3, 5 and 7 are the four fields; a shorter line is skipped.
                 If starray.Length > 7 Then
-                    foita = starray(1)
-                    chan = starray(3)
-                    ogawa = starray(5)
-                    niigawa = starray(7)
-                    foita = foita.Replace("""", "")
-                    chan = chan.Replace("""", "")
-                    ogawa = ogawa.Replace("""", "")
-                    niigawa = niigawa.Replace("""", "")
+                    name = starray(1)
+                    title = starray(3)
+                    comment = starray(5)
+                    url = starray(7)
+                    name = name.Replace("""", "")
+                    title = title.Replace("""", "")
+                    comment = comment.Replace("""", "")
+                    url = url.Replace("""", "")
                     ' Compares the third field with the text given to fshow; if the list is empty
                     ' (fshow never called, or a match in an earlier file cleared it), artxt(0) throws
                     ' and the Catch ends this file.
-                    If ogawa = artxt(0) Then
+                    If comment = artxt(0) Then
                         ' The reader is closed first because the writer below opens the same file for
                         ' overwrite.
                         sr.Close()
@@ -169,7 +169,7 @@ Public Class filework
                         sw = New System.IO.StreamWriter(fulpas, False, System.Text.Encoding.GetEncoding("shift-jis"))
                         ' The matched line keeps fields one, two and four and puts arst(0) in place of
                         ' the third; the other lines are written back as they were.
-                        lines(Array.IndexOf(lines, str)) = """" & foita & """,""" & chan & """," & """" & arst(0) & """,""" & niigawa & """"
+                        lines(Array.IndexOf(lines, str)) = """" & name & """,""" & title & """," & """" & arst(0) & """,""" & url & """"
                         For Each line As String In lines
                             sw.WriteLine(line)
                         Next
