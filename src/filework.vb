@@ -55,7 +55,7 @@ Public Class filework
     End Sub
     Sub ccb1(ByVal st1 As String)
         Dim fi As System.IO.FileInfo
-        Dim productCode As String
+        Dim filename As String
         Dim csvact As String
         Dim csvact2 As String
         Dim di As New System.IO.DirectoryInfo(Application.StartupPath & "\" & VB_FDR)
@@ -64,8 +64,8 @@ Public Class filework
         ' This pattern matches every CSV; the filter is the case-insensitive name test below, and
         ' an empty st1 lets every file through.
         For Each fi In di.GetFiles("**.csv", System.IO.SearchOption.AllDirectories)
-            productCode = System.IO.Path.GetFileNameWithoutExtension(fi.FullName)
-            csvact = UCase(productCode)
+            filename = System.IO.Path.GetFileNameWithoutExtension(fi.FullName)
+            csvact = UCase(filename)
             If csvact.IndexOf(csvact2) >= 0 Then
                 txtread(fi.FullName)
             End If
@@ -191,7 +191,7 @@ Public Class filework
     Sub projeect(ByVal st As String)
         Dim csvact2 As String
         Dim csvact As String
-        Dim productCode As String
+        Dim filename As String
         Dim fi As System.IO.FileInfo
         ' arpas(0) is set only by reading pas; after writepas clears it, this throws outside the
         ' Try until pas is read again.
@@ -200,8 +200,8 @@ Public Class filework
         csvact2 = UCase(st)
         Try
             For Each fi In di.GetFiles("*.sln", System.IO.SearchOption.AllDirectories)
-                productCode = System.IO.Path.GetFileNameWithoutExtension(fi.ToString())
-                csvact = UCase(productCode)
+                filename = System.IO.Path.GetFileNameWithoutExtension(fi.ToString())
+                csvact = UCase(filename)
                 If csvact.IndexOf(csvact2) >= 0 Then
                     ' Passes the file name with its extension, the form vbstart compares against.
                     r.readchan(fi.Name)
