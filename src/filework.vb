@@ -31,7 +31,6 @@ Public Class filework
     Sub txtchange(ByVal txt As String)
         Dim fi As System.IO.FileInfo
         Dim di As New System.IO.DirectoryInfo(Application.StartupPath & "\" & VB_FDR)
-        Dim r As New Form1
         Try
             ' The first failing file shows its message and the remaining files are skipped.
             Dim fis As System.IO.FileInfo() = di.GetFiles(txt & "*.csv", System.IO.SearchOption.AllDirectories)
@@ -59,7 +58,6 @@ Public Class filework
         Dim csvact As String
         Dim csvact2 As String
         Dim di As New System.IO.DirectoryInfo(Application.StartupPath & "\" & VB_FDR)
-        Dim r As New Form1
         csvact2 = UCase(st1)
         ' This pattern matches every CSV; the filter is the case-insensitive name test below, and
         ' an empty st1 lets every file through.
@@ -140,13 +138,11 @@ Public Class filework
         Dim str As String
         Dim sr As New System.IO.StreamReader(fulpas, System.Text.Encoding.GetEncoding("shift-jis"))
         Dim sw As System.IO.StreamWriter
-        Dim foilname As String
         Dim starray() As String
         str = sr.ReadLine
         Try
             While Not IsNothing(str)
-                foilname = str
-                starray = foilname.Split(New [Char]() {""""c})
+                starray = str.Split(New [Char]() {""""c})
                 ' Splitting "a","b","c","d" on quotes gives "", a, ",", b, ",", c, ",", d, "", so
                 ' indexes 1, 3, 5 and 7 are the four fields; a shorter line is skipped.
                 If starray.Length > 7 Then
